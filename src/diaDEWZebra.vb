@@ -37,6 +37,7 @@ Public Class diaDEWZebra
         SelectPrinter(currentPrinter)
 
         ShowDialog()
+        selectedPrinter = cboPrinterList.Text
 
         userCancelled = cancelled
 

@@ -14,6 +14,7 @@ Public Class frmDEPDeviceHistory
     Private Sub frmDEPDeviceHistory_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             strMessage(".")
+            InitTabletEvents()
 
             If (mobjDeviceHistory Is Nothing) Then
                 mobjDeviceHistory = New clsDEPDeviceHistory
@@ -556,7 +557,7 @@ Public Class frmDEPDeviceHistory
 
     Private Sub DetectScreenRotation(ByVal sender As Object, ByVal e As EventArgs)
         Try
-            strMessage("Screen Rotation Detected: " & gobjSettings.Orientation, 0)
+            strMessage("Screen Rotation Detected: " & objSettings.Orientation, 0)
 
             Dim screenRectangle As Rectangle = Screen.GetBounds(Screen.PrimaryScreen.Bounds)
         Catch ex As Exception

@@ -29,6 +29,8 @@ Public Class frmDEPPrintLabels
             CleanUpFiles()
             LoadSecurity()
             InitClass()
+            LoadSettings()
+            RefreshUI()
             LoadSalesOrder()
             Me.ShowDialog()
 
@@ -412,7 +414,7 @@ Public Class frmDEPPrintLabels
 
             Dim strItemNum As String = "NoImage"
             Dim strImgName As String = "NoImage.png"
-            Dim strImgPath As String = "https://item-images.example/NoImage.png"
+            Dim strImgPath As String = objSettings.strItemImageURL
             Dim strText As String = ""
 
             Try
