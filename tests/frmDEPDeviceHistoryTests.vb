@@ -65,14 +65,14 @@ Public Class frmDEPDeviceHistoryTests
         mfrmOrder.cboUnit.SelectedIndex = 2
         Dim dt As DataTable = OpenHistory()
         Click("A100", "Qty")
+        Assert.NotEqual(Color.Yellow, mfrm.dg.Item("ItemNum", RowOf("A100")).Style.BackColor)
         Click("B200", "Qty")
+        Assert.Equal(Color.Yellow, mfrm.dg.Item("ItemNum", RowOf("B200")).Style.BackColor)
         Click("C300", "Qty")
+        Assert.Equal(Color.Red, mfrm.dg.Item("ItemNum", RowOf("C300")).Style.BackColor)
+        Assert.Equal(4, dt.Rows.Find("B200")("Qty"))
         Assert.Equal("A100x1u2 B200x4u1 C300x1u2", OrderLines())
         Assert.Equal("Total: 32.50", mfrmOrder.lblTotal.Text)
-        Assert.Equal(4, dt.Rows.Find("B200")("Qty"))
-        Assert.NotEqual(Color.Yellow, mfrm.dg.Item("ItemNum", RowOf("A100")).Style.BackColor)
-        Assert.Equal(Color.Yellow, mfrm.dg.Item("ItemNum", RowOf("B200")).Style.BackColor)
-        Assert.Equal(Color.Red, mfrm.dg.Item("ItemNum", RowOf("C300")).Style.BackColor)
     End Sub
 
     <Fact>
