@@ -97,7 +97,12 @@ Public Class clsPDFRetailLabels2
                 File.WriteAllBytes(strFile, objBuilder.Build())
             End Using
 
-            Process.Start(strFile)
+            ' The labels are exported even where no program opens the PDF; the reason is kept in strError.
+            Try
+                Process.Start(strFile)
+            Catch ex As Exception
+                strError = "Labels saved to " & strFile & ", but could not be opened: " & ex.Message
+            End Try
             Return True
         Catch ex As Exception
             strError = ex.Message
