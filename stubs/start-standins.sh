@@ -14,6 +14,6 @@ lpadmin -p Zebra -E -v socket://127.0.0.1:9100 -m raw 2>/dev/null
 lpadmin -d Zebra
 pgrep -f "TCP-LISTEN:9100" >/dev/null ||
   setsid socat -u TCP-LISTEN:9100,bind=127.0.0.1,reuseaddr,fork "OPEN:$ZEBRA_OUT,creat,append" </dev/null >/dev/null 2>&1 &
-pgrep -f "http.server 8088" >/dev/null ||
-  setsid python3 -m http.server 8088 --bind 127.0.0.1 --directory images </dev/null >/dev/null 2>&1 &
+pkill -f "http.server 8088" && sleep 0.5
+setsid python3 -m http.server 8088 --bind 127.0.0.1 --directory images </dev/null >/dev/null 2>&1 &
 sleep 1
