@@ -42,7 +42,7 @@ Namespace Printer
             Dim hPrinter As IntPtr
             Dim intWritten As Integer = 0
             Dim blnSent As Boolean = False
-            If OpenPrinter(pstrPrinterName.Normalize(), hPrinter, IntPtr.Zero) Then
+            If OpenPrinter(pstrPrinterName, hPrinter, IntPtr.Zero) Then
                 If StartDocPrinter(hPrinter, 1, New DOCINFO) Then
                     If StartPagePrinter(hPrinter) Then
                         blnSent = WritePrinter(hPrinter, aryBytes, aryBytes.Length, intWritten) AndAlso intWritten = aryBytes.Length
