@@ -12,7 +12,8 @@ Public Class diaDEWZebra
 
     Private Sub diaDEWZebra_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
-            LoadPrinters()
+            ' GetPrinter has already filled the list and selected the current printer.
+            If cboPrinterList.Items.Count = 0 Then LoadPrinters()
             LoadTemplates()
             isLoading = False
         Catch ex As Exception

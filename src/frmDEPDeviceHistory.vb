@@ -101,8 +101,8 @@ Public Class frmDEPDeviceHistory
             dg.Columns("SSUQOH").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
 
 
-            ' The handlers index objTable.Rows with the grid's row index. The two match only while
-            ' the view keeps the table's order.
+            ' The handlers take the table row bound to the clicked grid row, so a sorted view still
+            ' changes the clicked item.
             dg.Columns("Qty").SortMode = DataGridViewColumnSortMode.NotSortable
 
             Return True
@@ -203,7 +203,7 @@ Public Class frmDEPDeviceHistory
     Private Function PerformUpdateGridWithAdd1(ByVal pintRow As Integer, ByVal pintCol As Integer) As Boolean
         Try
             Dim objTable As DataTable = dg.DataSource
-            Dim myRow As DataRow = objTable.Rows(pintRow)
+            Dim myRow As DataRow = CType(dg.Rows(pintRow).DataBoundItem, DataRowView).Row
             Dim intQty As Integer = 0
             Dim intChangedQty As Integer = 0
 
@@ -219,8 +219,8 @@ Public Class frmDEPDeviceHistory
             intChangedQty = intQty + 1
             myRow(pintCol) = intChangedQty
 
-            ' Errors from the order update are shown in the message label and not returned, so the
-            ' grid still shows the new quantity.
+            ' An error from the order update is shown in the message label, and the grid takes back
+            ' the new quantity.
             If intQty = 0 Then
                 AddItemLine(myRow("ItemNum"), mstrDefaultUnit, intChangedQty)
             Else
@@ -241,6 +241,7 @@ Public Class frmDEPDeviceHistory
             Return True
         Catch ex As Exception
             mstrError = ex.Message
+            CType(dg.DataSource, DataTable).RejectChanges()
             strMessage(mstrError, 1)
             Return False
         End Try
@@ -248,7 +249,7 @@ Public Class frmDEPDeviceHistory
     Private Function PerformUpdateGridWithSub1(ByVal pintRow As Integer, ByVal pintCol As Integer) As Boolean
         Try
             Dim objTable As DataTable = dg.DataSource
-            Dim myRow As DataRow = objTable.Rows(pintRow)
+            Dim myRow As DataRow = CType(dg.Rows(pintRow).DataBoundItem, DataRowView).Row
             Dim intQty As Integer = 0
             Dim intChangedQty As Integer = 0
 
@@ -279,6 +280,7 @@ Public Class frmDEPDeviceHistory
             Return True
         Catch ex As Exception
             mstrError = ex.Message
+            CType(dg.DataSource, DataTable).RejectChanges()
             strMessage(mstrError, 1)
             Return False
         End Try
@@ -287,7 +289,7 @@ Public Class frmDEPDeviceHistory
     Private Function PerformUpdateUnit(ByVal pintRow As Integer, ByVal pintCol As Integer) As Boolean
         Try
             Dim objTable As DataTable = dg.DataSource
-            Dim myRow As DataRow = objTable.Rows(pintRow)
+            Dim myRow As DataRow = CType(dg.Rows(pintRow).DataBoundItem, DataRowView).Row
             Dim intQty As Integer = 0
             Dim intOldUnit As Integer = 0
             Dim intNewUnit As Integer = 0
@@ -383,6 +385,7 @@ Public Class frmDEPDeviceHistory
             Return True
         Catch ex As Exception
             mstrError = ex.Message
+            CType(dg.DataSource, DataTable).RejectChanges()
             strMessage(mstrError, 1)
             Return False
         End Try
@@ -442,7 +445,7 @@ Public Class frmDEPDeviceHistory
 
     ''' <summary>
     ''' Each of these order-line calls is followed by a refresh of the parent grid and its prices.
-    ''' On failure the refresh is skipped and the error from objLines is shown.
+    ''' On failure the refresh is skipped, and the error from objLines is shown and passed on.
     ''' </summary>
     Private Sub AddItemLine(ByVal pstrItemNo As String, ByVal pstrUnit As String, ByVal pstrQty As String)
         Try
@@ -454,6 +457,7 @@ Public Class frmDEPDeviceHistory
         Catch ex As Exception
             mstrError = ex.Message
             strMessage(mstrError, 1)
+            Throw
         End Try
     End Sub
     Private Sub UpdateItemLine(ByVal pstrItemNo As String, ByVal pstrUnit As String, ByVal pstrQty As String)
@@ -466,6 +470,7 @@ Public Class frmDEPDeviceHistory
         Catch ex As Exception
             mstrError = ex.Message
             strMessage(mstrError, 1)
+            Throw
         End Try
     End Sub
     Private Sub UpdateItemUnit(ByVal pstrItemNo As String, ByVal pstrUnit As String, ByVal pstrQty As String)
@@ -478,6 +483,7 @@ Public Class frmDEPDeviceHistory
         Catch ex As Exception
             mstrError = ex.Message
             strMessage(mstrError, 1)
+            Throw
         End Try
     End Sub
     Private Sub DeleteItemLine(ByVal pstrItemNo As String, ByVal pstrUnit As String)
@@ -491,6 +497,7 @@ Public Class frmDEPDeviceHistory
         Catch ex As Exception
             mstrError = ex.Message
             strMessage(mstrError, 1)
+            Throw
         End Try
     End Sub
 

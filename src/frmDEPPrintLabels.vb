@@ -183,6 +183,7 @@ Public Class frmDEPPrintLabels
                 MsgBox("Could not reload data, try again later.")
             End If
         Catch ex As Exception
+            mstrError = ex.Message
             AddToLog("Couldn't reload: " & mstrError)
         End Try
     End Sub
@@ -264,6 +265,7 @@ Public Class frmDEPPrintLabels
 
             Return True
         Catch ex As Exception
+            mstrError = ex.Message
             AddToLog("Couldn't load SO: " & mstrError)
             Return False
         End Try
@@ -305,7 +307,7 @@ Public Class frmDEPPrintLabels
 
     Private Sub btnHelp_MouseLeave(sender As System.Object, e As System.EventArgs) Handles btnHelp.MouseLeave
         Try
-            strMessage("")
+            lblMessage.Text = ""
 
         Catch exp As Exception
             strMessage("")
@@ -315,7 +317,7 @@ Public Class frmDEPPrintLabels
 
     ''' <summary>
     ''' A blank message leaves the label unchanged, so strMessage("") does not clear earlier text. A
-    ''' color above 0 adds the "Error : " prefix.
+    ''' color above 0 adds the "Error : " prefix and shows the label in red.
     ''' </summary>
     Private Sub strMessage(ByVal pstrMessage As String, Optional ByVal pintColor As Integer = 0)
         Dim ForeColor As Color = Color.Black
@@ -329,6 +331,7 @@ Public Class frmDEPPrintLabels
                 lblMessage.Text = pstrMessage
             End If
         End If
+        lblMessage.ForeColor = ForeColor
 
     End Sub
     Private Sub strMessageBox(ByVal pstrMessage As String, Optional ByVal pintColor As Integer = 0)
@@ -369,9 +372,7 @@ Public Class frmDEPPrintLabels
 
             'export to PDF
             If Not mcls.ExportToPDF Then
-                ' mstrMessage is a form-level field and is never reset, so each failed export in
-                ' the same session adds to the text that is thrown.
-                mstrMessage += "Could not export labels.  " & mcls.strError
+                mstrMessage = "Could not export labels.  " & mcls.strError
                 Throw New Exception(mstrMessage)
             End If
 
@@ -449,6 +450,7 @@ Public Class frmDEPPrintLabels
                     strText = strImgPath.Replace("NoImage.png", strImgName)
                     ' The picture is cleared before downloading so that, if both downloads fail,
                     ' the previous item's image is not left showing beside the new item number.
+                    If picItemImage.Image IsNot Nothing Then picItemImage.Image.Dispose()
                     picItemImage.Image = Nothing
                     Try
                         ' Both downloads are synchronous on the UI thread, so the dialog stops
@@ -464,6 +466,7 @@ Public Class frmDEPPrintLabels
                 Else
                     grpItemDetails.Text = "Item Details: "
                     strText = ""
+                    If picItemImage.Image IsNot Nothing Then picItemImage.Image.Dispose()
                     picItemImage.Image = Nothing
                 End If
             Catch ex As Exception

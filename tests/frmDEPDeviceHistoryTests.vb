@@ -33,7 +33,7 @@ Public Class frmDEPDeviceHistoryTests
     End Sub
 
     Private Function RowOf(ByVal pstrItemNum As String) As Integer
-        Return CType(mfrm.dg.DataSource, DataTable).Rows.IndexOf(CType(mfrm.dg.DataSource, DataTable).Rows.Find(pstrItemNum))
+        Return mfrm.dg.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("ItemNum").Value.ToString = pstrItemNum).Index
     End Function
 
     Private Function OrderLines() As String
@@ -119,6 +119,15 @@ Public Class frmDEPDeviceHistoryTests
         Click("C300", "Qty")
         Click("C300", "Unit")
         Assert.Equal("A100x1u2 B200x3u1 C300x1u1", OrderLines())
+    End Sub
+
+    <Fact>
+    Public Sub ClicksInASortedGridChangeTheClickedItem()
+        OpenHistory()
+        mfrm.dg.Sort(mfrm.dg.Columns("ItemNum"), ComponentModel.ListSortDirection.Descending)
+        Click("C300", "Qty")
+        Click("B200", "Unit")
+        Assert.Equal("B200x3u2 C300x1u1", OrderLines())
     End Sub
 
     <Fact>
