@@ -61,6 +61,7 @@ Public Class clsPDFRetailLabels2
             Dim objRetailColumn As DataColumn = dt.Columns.Cast(Of DataColumn).Where(Function(c) c.ColumnName.StartsWith("Retail")).ElementAt(intDisplayRetailIndex)
             Dim strLogoPath As String = Path.Combine(objSettings.strRetailLabelsPath, "Logo.png")
             Dim blnLogo As Boolean = Not blnExcludeLogo AndAlso File.Exists(strLogoPath)
+            Dim aryLogo() As Byte = If(blnLogo, File.ReadAllBytes(strLogoPath), Nothing)
             Dim strFile As String = Path.Combine(objSettings.strRetailLabelsPath, "RetailLabels" & Now.ToString("yyyyMMddHHmmss") & ".pdf")
 
             Using objBuilder As New PdfDocumentBuilder
@@ -91,7 +92,7 @@ Public Class clsPDFRetailLabels2
                     End If
                     If blnLogo Then
                         Dim dblLogo As Double = objSheet.dblLabelHeight * 0.4
-                        objPage.AddPng(File.ReadAllBytes(strLogoPath), New PdfRectangle(dblLeft + objSheet.dblLabelWidth - dblLogo - 2, dblTop - dblLogo - 2, dblLeft + objSheet.dblLabelWidth - 2, dblTop - 2))
+                        objPage.AddPng(aryLogo, New PdfRectangle(dblLeft + objSheet.dblLabelWidth - dblLogo - 2, dblTop - dblLogo - 2, dblLeft + objSheet.dblLabelWidth - 2, dblTop - 2))
                     End If
                 Next
                 File.WriteAllBytes(strFile, objBuilder.Build())
