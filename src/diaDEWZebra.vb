@@ -46,18 +46,16 @@ Public Class diaDEWZebra
     End Function
 
     Private Sub SelectPrinter(printerName As String)
-        ' This local only marks whether printerName was found in the list. It is separate from the
-        ' cancelled field, which this method leaves unchanged.
-        Dim cancelled As Boolean = False
+        Dim found As Boolean = False
         For Each pr As String In cboPrinterList.Items
             If pr = printerName Then
                 cboPrinterList.SelectedItem = pr
-                cancelled = True
+                found = True
                 Exit For
             End If
         Next
 
-        If Not cancelled Then
+        If Not found Then
             ' Set to default printer
             Dim prtDefault As New PrinterSettings
             ' A new PrinterSettings names the default printer. If that name is not in the list,
