@@ -351,7 +351,7 @@ Public Class frmDEPPrintLabels
 
     End Sub
 
-    Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click
+    Private Sub btnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click
 
         Try
             ' A count of one row or fewer only warns the user. The export still runs and uses

@@ -31,7 +31,7 @@ Public Class frmDEPPrintLabelsTests
     End Function
 
     Private Function PrintAndReadPDF() As String
-        Return ExportAndReadPDF(Sub() CallPrivate(mfrm, "OK_Button_Click", Nothing, EventArgs.Empty))
+        Return ExportAndReadPDF(Sub() CallPrivate(mfrm, "btnPrint_Click", Nothing, EventArgs.Empty))
     End Function
 
     Private Function ExportAndReadPDF(ByVal pobjExport As Action) As String
