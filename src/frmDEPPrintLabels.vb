@@ -408,7 +408,7 @@ Public Class frmDEPPrintLabels
 
         Try
             If e.ColumnIndex < 0 Then Exit Sub
-            Dim stColName As String = dg.Columns(e.ColumnIndex).Name
+            Dim strColName As String = dg.Columns(e.ColumnIndex).Name
             ' Header clicks report index -1, and indexing Rows or Columns with it would throw, so
             ' both checks must come before any cell access.
             If e.RowIndex < 0 Then Exit Sub
@@ -421,7 +421,7 @@ Public Class frmDEPPrintLabels
             Try
                 ' Only the UPC1 to UPC4 columns map to an image. Any other column falls through to
                 ' NoImage and clears the panel.
-                Select Case stColName
+                Select Case strColName
                     Case Is = "UPC1"
                         strItemNum = dg.Rows(e.RowIndex).Cells(e.ColumnIndex).Value.ToString
                         strImgName = strItemNum + ".jpg"
