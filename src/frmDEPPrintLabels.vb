@@ -320,9 +320,9 @@ Public Class frmDEPPrintLabels
     ''' color above 0 adds the "Error : " prefix and shows the label in red.
     ''' </summary>
     Private Sub strMessage(ByVal pstrMessage As String, Optional ByVal pintColor As Integer = 0)
-        Dim ForeColor As Color = Color.Black
+        Dim objColor As Color = Color.Black
         If pintColor > 0 Then
-            ForeColor = Color.Red
+            objColor = Color.Red
             If pstrMessage.Trim.Length > 0 Then
                 lblMessage.Text = "Error : " + pstrMessage
             End If
@@ -331,7 +331,7 @@ Public Class frmDEPPrintLabels
                 lblMessage.Text = pstrMessage
             End If
         End If
-        lblMessage.ForeColor = ForeColor
+        lblMessage.ForeColor = objColor
 
     End Sub
     Private Sub strMessageBox(ByVal pstrMessage As String, Optional ByVal pintColor As Integer = 0)
