@@ -519,9 +519,7 @@ Public Class frmDEPDeviceHistory
     ''' "Error : " prefix.
     ''' </summary>
     Private Sub strMessage(ByVal pstrMessage As String, Optional ByVal pintColor As Integer = 0)
-        Dim objColor As Color = Color.Black
         If pintColor > 0 Then
-            objColor = Color.Red
             If pstrMessage.Trim.Length > 0 Then
                 Me.lblMessage.Text = "Error : " + pstrMessage
             End If
@@ -535,7 +533,6 @@ Public Class frmDEPDeviceHistory
     ''' This also shows a message box, so it stops the user until it is closed.
     ''' </summary>
     Private Sub strMessageBox(ByVal pstrMessage As String, Optional ByVal pintColor As Integer = 0)
-        Dim objColor As Color = Color.Black
         If pstrMessage.Trim.Length = 0 Then Exit Sub
 
         If pintColor > 0 Then
@@ -565,8 +562,6 @@ Public Class frmDEPDeviceHistory
     Private Sub DetectScreenRotation(ByVal sender As Object, ByVal e As EventArgs)
         Try
             strMessage("Screen Rotation Detected: " & objSettings.Orientation, 0)
-
-            Dim screenRectangle As Rectangle = Screen.GetBounds(Screen.PrimaryScreen.Bounds)
         Catch ex As Exception
             mstrError = ex.Message
             strMessageBox(mstrError, 1)

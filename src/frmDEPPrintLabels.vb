@@ -46,9 +46,7 @@ Public Class frmDEPPrintLabels
     End Sub
 
     Private Function InitLogging() As Boolean
-        Dim strString As String = ""
         Dim blnReturn As Boolean = False
-        Dim strLog As String = ""
         Try
             ' Clears the error state left by an earlier load, because Dialog_Load can run again on
             ' the same form.
@@ -335,8 +333,6 @@ Public Class frmDEPPrintLabels
 
     End Sub
     Private Sub strMessageBox(ByVal pstrMessage As String, Optional ByVal pintColor As Integer = 0)
-        Dim ForeColor As Color = Color.Black
-
         ' Blank messages show neither the label text nor a message box.
         If pstrMessage.Trim.Length = 0 Then Exit Sub
 
