@@ -368,7 +368,7 @@ Public Class frmDEPDeviceHistory
                 End Try
 
                 'Don't change the unit if they are the same.
-                If intAvailUnit > 0 And intAvailUnit <> Str(intOldUnit) Then
+                If intAvailUnit > 0 And intAvailUnit <> intOldUnit Then
                     intNewUnit = Val(aryUnits(i))
                     myRow(pintCol) = intNewUnit
 
